@@ -15,6 +15,7 @@ Imports System.Runtime.InteropServices
 
 <Assembly: AssemblyVersion("2.0.9.0")>
 <Assembly: AssemblyFileVersion("2.0.9.0")>
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
 
 
 Namespace A
