@@ -96,7 +96,7 @@ Partial Class frmPermitListOnly
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmPermitListOnly"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Permitted List"
         Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -4,9 +4,13 @@ Imports DevComponents.DotNetBar
 
 Namespace DevComponents.DotNetBar.Controls
 
-    ''' <summary>The small button at the right of a TextBoxX.</summary>
+    ''' <summary>
+    ''' The small button at the right of a TextBoxX, shown by a label: under Mono a Button this
+    ''' small draws no text.
+    ''' </summary>
     Public Class InputButtonSettings
-        Private ReadOnly button As New Button With {.Dock = DockStyle.Right, .Width = 36, .Visible = False}
+        Private ReadOnly button As New Label With {.Dock = DockStyle.Right, .Width = 36, .Visible = False, .BackColor = SystemColors.Control,
+                                                   .BorderStyle = BorderStyle.FixedSingle, .TextAlign = ContentAlignment.MiddleCenter}
         Private buttonVisible As Boolean
 
         Friend Sub New(owner As Control)
