@@ -6,11 +6,16 @@ Imports DevComponents.DotNetBar
 Namespace W10MPCL
 
     Public Module DPI
-        ''' <summary>The screen's DPI over 96: 1 at 96 DPI.</summary>
+        Private screenScale As Single
+
+        ''' <summary>The screen's DPI over 96: 1 at 96 DPI. Read from the screen once.</summary>
         Friend Function ScaleFactor() As Single
-            Using g As Graphics = Graphics.FromHwnd(IntPtr.Zero)
-                Return g.DpiX / 96.0F
-            End Using
+            If screenScale = 0 Then
+                Using g As Graphics = Graphics.FromHwnd(IntPtr.Zero)
+                    screenScale = g.DpiX / 96.0F
+                End Using
+            End If
+            Return screenScale
         End Function
 
         Public Sub SetAdvTreeColumnWidth(tree As AdvTree)
