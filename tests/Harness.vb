@@ -62,18 +62,31 @@ Public Module Harness
         Return New Point(bounds.X + bounds.Width \ 2, bounds.Y + bounds.Height \ 2)
     End Function
 
-    ''' <summary>Runs action on the dialog of type T once it is shown, from inside its modal loop.</summary>
-    Public Sub WhenShown(Of T As Form)(action As Action(Of T))
+    ''' <summary>Runs action on the dialog of type T (or of the type named) once it is shown, from inside its modal loop.</summary>
+    Public Sub WhenShown(Of T As Form)(action As Action(Of T), Optional typeName As String = Nothing)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
-                Dim dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                Dim dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso (typeName Is Nothing OrElse f.GetType().Name = typeName))
                 If dialog Is Nothing Then Return
                 timer.Dispose()
                 action(dialog)
             End Sub
         timer.Start()
     End Sub
+
+    ''' <summary>Runs save while another writer holds the hosts file; returns the caption of the message box it shows.</summary>
+    Public Function MessageWhileLocked(save As Action) As String
+        Dim caption As String = Nothing
+        Using lock As New FileStream(W10MPCL.hostsFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            WhenShown(Of Form)(Sub(box)
+                                   caption = box.Text
+                                   box.Close()
+                               End Sub, "MessageBoxForm")
+            save()
+        End Using
+        Return caption
+    End Function
 
     Public Sub WaitUntil(condition As Func(Of Boolean))
         Dim deadline As Date = Date.Now.AddSeconds(10)

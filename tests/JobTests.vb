@@ -26,6 +26,10 @@ Public Class JobTests
     <Fact>
     Public Sub SaveWritesTheHeaderAndOneLinePerRow()
         Dim form As TestMain = Open("# old comment" & vbLf & "127.0.0.1 localhost" & vbLf & "0.0.0.0" & vbTab & "ads.example" & vbLf)
+        ' A hosts file locked by another writer is not saved, and the user is told so, not that it was saved.
+        Assert.Equal(W10MPCL.appTitle, MessageWhileLocked(AddressOf form.biSaveHosts.RaiseClick))
+        Assert.Empty(form.Controls.OfType(Of Label)())
+
         form.biSaveHosts.RaiseClick()
         Assert.Equal({"# Copyright (c) 1993-2009 " & W10MPCL.appTitle, "#", "# Localhost IP", "127.0.0.1    localhost", "0.0.0.0    ads.example"},
                      File.ReadAllLines(W10MPCL.hostsFile))
@@ -112,6 +116,14 @@ Public Class JobTests
         form.biRemove.RaiseClick()
         Assert.Equal({"b.example|0.0.0.0|Blocked"}, Rows(form))
         Assert.False(form.biRemove.Enabled)
+
+        ' With the last row gone, neither Remove nor Verify Selected is left on.
+        form.atHostEditor.SelectedNode = Row(form, "b.example")
+        Row(form, "b.example").Checked = True
+        form.biRemove.RaiseClick()
+        Assert.Empty(Rows(form))
+        Assert.False(form.biRemove.Enabled)
+        Assert.False(form.biVerifySelected.Enabled)
     End Sub
 
     <Fact>
@@ -174,15 +186,20 @@ Public Class JobTests
     <Fact>
     Public Sub HostsFileEditsAndSavesTheFileText()
         Dim form As TestMain = Open("0.0.0.0 ads.example" & vbLf)
-        Dim shown As String = Nothing
+        Dim shown As String = Nothing, message As String = Nothing, stayed As Boolean
         WhenShown(Of frmHostsFile)(
             Sub(dialog)
                 shown = dialog.tbHostFile.Text
                 dialog.tbHostFile.Text = "# edited" & vbLf & "127.0.0.1 localhost"
+                ' A locked hosts file is not written: the user is told, and the dialog stays open with the edits.
+                message = MessageWhileLocked(AddressOf dialog.btnXSave.PerformClick)
+                stayed = dialog.DialogResult = DialogResult.None
                 dialog.btnXSave.PerformClick()
             End Sub)
         form.biHostsFile.RaiseClick()
         Assert.Equal("0.0.0.0 ads.example" & vbLf, shown)
+        Assert.Equal(W10MPCL.appTitle, message)
+        Assert.True(stayed)
         Assert.Equal("# edited" & Environment.NewLine & "127.0.0.1 localhost" & Environment.NewLine, File.ReadAllText(W10MPCL.hostsFile))
         Assert.Equal({"localhost|127.0.0.1|Accessible"}, Rows(form))
     End Sub

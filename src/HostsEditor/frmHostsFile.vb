@@ -42,17 +42,20 @@ Public Class frmHostsFile
             Try
                 ' False overwrites the whole file. Encoding.Default matches the encoding used on
                 ' load, so the text round-trips in the system code page.
-                Dim file As New IO.StreamWriter(hostsFile, False, System.Text.Encoding.Default)
-                If file IsNot Nothing Then
-                    ' Every line, including the last, gets a line break appended.
-                    For Each s As String In tbHostFile.Lines
-                        file.WriteLine(s)
+                Using file As New IO.StreamWriter(hostsFile, False, System.Text.Encoding.Default)
+                    If file IsNot Nothing Then
+                        ' Every line, including the last, gets a line break appended.
+                        For Each s As String In tbHostFile.Lines
+                            file.WriteLine(s)
 
-                    Next
-                    file.Close()
-                End If
+                        Next
+                        file.Close()
+                    End If
+                End Using
             Catch ex As Exception
-
+                ' A failed write is shown, and the form stays open with the edits.
+                MessageBox.Show(ex.Message, appTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
             End Try
 
         End If

@@ -223,32 +223,37 @@ Public Class frmMain
     ''' <summary>
     ''' The file is rewritten from scratch. Only the three header lines and one "IP    host" line
     ''' per top-level node are kept, so comment lines read in earlier are not written back.
+    ''' False when nothing could be written; a failed write is shown to the user.
     ''' </summary>
-    Public Sub WriteHostFile()
+    Public Function WriteHostFile() As Boolean
         If Not CanDeleteFileFolder(hostsFile) Then
             ' If the file cannot be deleted and its permissions cannot be changed, nothing is
             ' written.
             If Not ChangeFileDirPermission(hostsFile, False, True) Then
-                Return
+                Return False
             End If
         End If
 
         Try
-            Dim sw As New StreamWriter(hostsFile, False, System.Text.Encoding.Default)
-            If sw IsNot Nothing Then
-                sw.WriteLine("# Copyright (c) 1993-2009 " & appTitle)
-                sw.WriteLine("#")
-                sw.WriteLine("# Localhost IP")
-                For Each item As Node In atHostEditor.Nodes
-                    ' IP first, then spaces, then host, in the layout ReadHostsFile splits on. The
-                    ' encoding matches the reader's Encoding.Default.
-                    sw.WriteLine(item.Cells(1).Text & "    " & item.Text)
-                Next
-                sw.Close()
-            End If
+            Using sw As New StreamWriter(hostsFile, False, System.Text.Encoding.Default)
+                If sw IsNot Nothing Then
+                    sw.WriteLine("# Copyright (c) 1993-2009 " & appTitle)
+                    sw.WriteLine("#")
+                    sw.WriteLine("# Localhost IP")
+                    For Each item As Node In atHostEditor.Nodes
+                        ' IP first, then spaces, then host, in the layout ReadHostsFile splits on. The
+                        ' encoding matches the reader's Encoding.Default.
+                        sw.WriteLine(item.Cells(1).Text & "    " & item.Text)
+                    Next
+                    sw.Close()
+                End If
+            End Using
         Catch ex As Exception
+            MessageBox.Show(ex.Message, appTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' Adds a row with an empty IP and status. Finishing the host edit then resolves the IP through
@@ -330,8 +335,7 @@ Public Class frmMain
     End Sub
 
     Private Sub biSaveHosts_Click(sender As Object, e As EventArgs) Handles biSaveHosts.Click
-        WriteHostFile()
-        ToastNotification(Me, str6, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
+        If WriteHostFile() Then ToastNotification(Me, str6, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
     End Sub
 
     Private Sub btnXPermit_Click(sender As Object, e As EventArgs) Handles btnXPermit.Click
@@ -518,6 +522,8 @@ Public Class frmMain
             biVerify.Enabled = True
             tbxFind.Enabled = True
         Else
+            biRemove.Enabled = False
+            biVerifySelected.Enabled = False
             biEdit.Enabled = False
             biVerify.Enabled = False
             biOpenHost.Enabled = False
