@@ -108,13 +108,13 @@ Public Class JobTests
 
     <Fact>
     Public Sub RemoveTakesTheCheckedRows()
-        Dim form As TestMain = Open("0.0.0.0 a.example" & vbLf & "0.0.0.0 b.example" & vbLf & "0.0.0.0 c.example" & vbLf)
+        Dim form As TestMain = Open("0.0.0.0 a.example" & vbLf & "127.0.0.1 b.example" & vbLf & "0.0.0.0 c.example" & vbLf)
         Assert.False(form.biRemove.Enabled)
         Row(form, "a.example").Checked = True
         Row(form, "c.example").Checked = True
         Assert.True(form.biRemove.Enabled)
         form.biRemove.RaiseClick()
-        Assert.Equal({"b.example|0.0.0.0|Blocked"}, Rows(form))
+        Assert.Equal({"b.example|127.0.0.1|Accessible"}, Rows(form))
         Assert.False(form.biRemove.Enabled)
 
         ' With the last row gone, neither Remove nor Verify Selected is left on.
