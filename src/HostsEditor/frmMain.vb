@@ -10,15 +10,15 @@ Public Class frmMain
     Private imgUnavailable As Image = MyClsIcon.GetSystemImageresDLLImageByDPI(259, 16)
     Private imgUnknown As Image = MyClsIcon.GetSystemImageresDLLImageByDPI(94, 16)
     Private oldIP As String
-    Dim str1 As String = "Punch holes in a server's firewall, it can allow a client computer that is outside the firewall setup to access the programs on the server computer as if the client were inside the same network as the server."
+    Dim strHelp As String = "Punch holes in a server's firewall, it can allow a client computer that is outside the firewall setup to access the programs on the server computer as if the client were inside the same network as the server."
     Dim str4 As String = "This editor can make your PC secure, the hosts file can prevent some malicious websites, you can even block it for some trusted websites."
-    Dim str5 As String = "Your internet connection is not available, if you want to verify IP address, you need internet connection."
-    Dim str6 As String = "The hosts file is successfully saved."
-    Dim str7 As String = "This hostname was already added to the list."
-    Dim str8 As String = "Blocked"
-    Dim str9 As String = "Accessible"
-    Dim str10 As String = "Unavailable"
-    Dim str11 As String = "Unknown"
+    Dim strNoInternet As String = "Your internet connection is not available, if you want to verify IP address, you need internet connection."
+    Dim strSaved As String = "The hosts file is successfully saved."
+    Dim strHostExists As String = "This hostname was already added to the list."
+    Dim strBlocked As String = "Blocked"
+    Dim strAccessible As String = "Accessible"
+    Dim strUnavailable As String = "Unavailable"
+    Dim strUnknown As String = "Unknown"
 
     ''' <summary>
     ''' Statuses are stored in the status cell as translated text, never as these names. Every
@@ -46,7 +46,8 @@ Public Class frmMain
         Application.DoEvents()
 
         ' This must run before the title is built and before ReadHostsFile. The title uses the
-        ' translated appTitle, and node status cells are filled with the translated str8 to str11.
+        ' translated appTitle, and node status cells are filled with the translated strBlocked to
+        ' strUnknown.
         MultiLanguage()
 
         Text = appTitle & " - " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor
@@ -68,7 +69,7 @@ Public Class frmMain
 
         ' appTitle must contain "-", or indexing the split result throws.
         BalloonTip1.SetBalloonCaption(sbHelp, appTitle.Split("-")(1).Trim)
-        BalloonTip1.SetBalloonText(sbHelp, str1)
+        BalloonTip1.SetBalloonText(sbHelp, strHelp)
         AddHandler BalloonTip1.BalloonDisplaying, AddressOf ShowHelpTip.BalloonTip_BalloonDisplaying
 
         'Create hosts file.
@@ -83,7 +84,7 @@ Public Class frmMain
         End If
 
         If IsInternetConnected() = False Then
-            MessageBox.Show(str5, appTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(strNoInternet, appTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
         ReadHostsFile()
@@ -113,15 +114,15 @@ Public Class frmMain
             W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXPermit, 457)
             W10MPCL.MultiLanguage.ComponentUpdateLangText(cbiCheckAll, 1390)
             W10MPCL.MultiLanguage.TextBoxXWatermarkUpdateLangText(tbxFind, 870)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str1, 458)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strHelp, 458)
             W10MPCL.MultiLanguage.StringUpdateLangText(str4, 460)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str5, 461)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str6, 462)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str7, 463)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str8, 1741)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str9, 2704)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str10, 946)
-            W10MPCL.MultiLanguage.StringUpdateLangText(str11, 439)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strNoInternet, 461)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strSaved, 462)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strHostExists, 463)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strBlocked, 1741)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strAccessible, 2704)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strUnavailable, 946)
+            W10MPCL.MultiLanguage.StringUpdateLangText(strUnknown, 439)
         End If
     End Sub
 
@@ -131,13 +132,13 @@ Public Class frmMain
     ''' </summary>
     Public Function GetEnumHostStausLanguae(ByVal Status As String) As String
         If Status = EnumHostStaus.Blocked.ToString Then
-            Return str8
+            Return strBlocked
         ElseIf Status = EnumHostStaus.Accessible.ToString Then
-            Return str9
+            Return strAccessible
         ElseIf Status = EnumHostStaus.Unavailable.ToString Then
-            Return str10
+            Return strUnavailable
         ElseIf Status = EnumHostStaus.Unknown.ToString Then
-            Return str11
+            Return strUnknown
         Else
             Return ""
         End If
@@ -335,7 +336,7 @@ Public Class frmMain
     End Sub
 
     Private Sub biSaveHosts_Click(sender As Object, e As EventArgs) Handles biSaveHosts.Click
-        If WriteHostFile() Then ToastNotification(Me, str6, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
+        If WriteHostFile() Then ToastNotification(Me, strSaved, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
     End Sub
 
     Private Sub btnXPermit_Click(sender As Object, e As EventArgs) Handles btnXPermit.Click
@@ -396,7 +397,7 @@ Public Class frmMain
         For Each nd As Node In atHostEditor.Nodes
             If nd IsNot e.Cell.Parent Then
                 If e.NewText.ToLower = nd.Text.ToLower Then
-                    ToastNotification(Me, str7, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
+                    ToastNotification(Me, strHostExists, 5000, DevComponents.DotNetBar.eToastPosition.MiddleCenter)
                     e.Cancel = True
                     e.Cell.Parent.Remove()
                     Exit Sub
