@@ -17,7 +17,7 @@ Public Class frmHostsFile
 
     Private Sub MultiLanguage()
         ' English keeps the designer's texts.
-        If W10MPCL.MultiLanguage.CurrentLanguage <> W10MPCL.MultiLanguage.LanguageType.ENGLISH.ToString Then
+        If W10MPCL.MultiLanguage.CurrentLanguage <> W10MPCL.MultiLanguage.LanguageType.English.ToString Then
             W10MPCL.MultiLanguage.ComponentUpdateLangText(Me, 2926)
 
             W10MPCL.MultiLanguage.ComponentUpdateLangText(btnXClose, 5)
