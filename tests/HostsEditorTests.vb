@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports DevComponents.DotNetBar.Controls
 Imports HostsEditor
 
-Public Class JobTests
+Public Class HostsEditorTests
 
     <Fact>
     Public Sub ReadingTheHostsFileSetsEachRowsStatus()
